@@ -14,6 +14,7 @@ Public Class UploadSecurityTests
         upload = Check("foto.png", "jpg,gif", "")
         Assert.False(upload.Valid)
         Assert.Equal("Extensão PNG não permitida.", upload.ErrorDescription)
+        Assert.True(Check("FOTO.GIF", "jpg, gif", "").Valid)
     End Sub
 
     <Fact>
@@ -22,6 +23,7 @@ Public Class UploadSecurityTests
         Assert.False(upload.Valid)
         Assert.Equal("Extensão EXE não permitida.", upload.ErrorDescription)
         Assert.True(Check("foto.jpg", "", "exe, bat").Valid)
+        Assert.Equal("Extensão BAT não permitida.", Check("virus.bat", "", "exe, bat").ErrorDescription)
     End Sub
 
     <Fact>

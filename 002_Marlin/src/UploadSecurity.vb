@@ -46,10 +46,11 @@ Public Class UploadSecurity
             If ExtensionsAllowed <> "" Then
                 lTmpArray = Split(ExtensionsAllowed, ",")
                 For I = 0 To UBound(lTmpArray)
-                    lTmpLen = Len(lTmpArray(I))
-                    If Right(FileName, lTmpLen) <> lTmpArray(I) Then
+                    lTmpExtension = UCase(Trim("" & lTmpArray(I)))
+                    lTmpLen = Len(lTmpExtension)
+                    If Right(lTmpFileName, lTmpLen) <> lTmpExtension Then
                         lTmpValid = False
-                        ErrorDescription = "Extensão " & UCase(Right(FileName, lTmpLen)) & " não permitida."
+                        ErrorDescription = "Extensão " & Right(lTmpFileName, lTmpLen) & " não permitida."
                     Else
                         lTmpValid = True
                         ErrorDescription = ""
@@ -66,7 +67,7 @@ Public Class UploadSecurity
                     lTmpLen = Len(lTmpExtension)
                     If Right(lTmpFileName, lTmpLen) = lTmpExtension Then
                         lTmpValid = False
-                        ErrorDescription = "Extensão " & UCase(lTmpArray(I)) & " não permitida."
+                        ErrorDescription = "Extensão " & lTmpExtension & " não permitida."
                         Exit For
                     Else
                         lTmpValid = True
@@ -81,6 +82,7 @@ Public Class UploadSecurity
                 ErrorDescription = "É necessário informar as extensões permitidas e/ou as extensões proibidas."
             End If
             If FileName = "" Then
+                Valid = False
                 ErrorDescription = "É necessário informar o nome do arquivo."
             End If
 
