@@ -1,7 +1,7 @@
 Public Class UploadSecurity
 
     Private lStrErrorDescription As String
-    Private lStrValid As Boolean
+    Private lBlnValid As Boolean
 
     Public Property ErrorDescription() As String
         Get
@@ -14,10 +14,10 @@ Public Class UploadSecurity
 
     Public Property Valid() As Boolean
         Get
-            Return lStrValid
+            Return lBlnValid
         End Get
         Set(ByVal Value As Boolean)
-            lStrValid = Value
+            lBlnValid = Value
         End Set
     End Property
 
