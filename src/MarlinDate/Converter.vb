@@ -292,7 +292,7 @@ Public Class Converter
     End Function
 
     ''' <summary>
-    ''' Builds the year-first form with the time, for example "123.07.09 08:05:03".
+    ''' Builds the year-first form with the time, for example "2026.12.16 08:05:03".
     ''' </summary>
     Public Function GetDateTimeNowToDB() As String
         Return ConvertToDB(GetDateNow()) & " " & GetTimeNow()
